@@ -15,7 +15,7 @@ Namespace ASCOM.Utilities
     Private Received As String = ""
 
     Private Sub CheckOpen()
-      If Not Connected Then Throw New InvalidOperationException("Serial port " & PortName & " is not open.")
+      If Not Connected Then Throw New InvalidOperationException("The serial port is not open.")
     End Sub
 
     Public Sub ClearBuffers()
