@@ -43,7 +43,6 @@ Partial Class DialogPosition
     Me.NumericPosition.Name = "NumericPosition"
     Me.NumericPosition.Size = New System.Drawing.Size(121, 20)
     Me.NumericPosition.TabIndex = 1
-    Me.NumericPosition.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
     '
     'OK_Button
     '

@@ -43,7 +43,6 @@ Partial Class DialogUpLimit
     Me.NumericUpLimit.Name = "NumericUpLimit"
     Me.NumericUpLimit.Size = New System.Drawing.Size(121, 20)
     Me.NumericUpLimit.TabIndex = 1
-    Me.NumericUpLimit.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
     '
     'OK_Button
     '
