@@ -1,8 +1,6 @@
 ' Plays an ASCOM client's part for the driver. "/register" and "/unregister" run the driver's
 ' registration functions as COM registration would; with no argument each line read from standard
 ' input calls that member of a new Focuser: "Connected = True", "Move 1500", "Position".
-Imports System.Reflection
-Imports System.Runtime.InteropServices
 
 Module Program
 

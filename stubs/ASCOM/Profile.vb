@@ -1,7 +1,5 @@
 ' Stand-in for the ASCOM Platform's Profile: each driver's values are kept in the current user's
 ' registry (which Mono keeps under the home folder), so that they outlast the process.
-Imports Microsoft.Win32
-
 Namespace ASCOM.Utilities
 
   Public Class Profile
