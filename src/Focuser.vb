@@ -29,16 +29,19 @@ Public Class Focuser
     Friend Shared AscomUtil As ASCOM.Utilities.Util
     Private AstroFocusIsMoving As Boolean = False
     Friend Shared AscomSerial As Serial
+    ' Longest wait for the end of a move: 15 minutes, more than a full travel takes at the
+    ' controller's default pulse and pause.
+    Friend Shared MoveTimeoutMs As Integer = 900000
 
     ''' <summary>
-    ''' The serial and utility objects are Shared, so each new Focuser replaces the ones every
-    ''' instance uses.
+    ''' The serial and utility objects are Shared by every instance. Each new Focuser replaces the
+    ''' utility object; the serial object is made once, so an open port is never replaced.
     ''' </summary>
     Public Sub New()
         ReadProfile()
         ArduinoConnected = False
         AscomUtil = New Utilities.Util()
-        AscomSerial = New Serial
+        If AscomSerial Is Nothing Then AscomSerial = New Serial
         ' This timeout applies to every single read of a reply line.
         AscomSerial.ReceiveTimeoutMs = 500
     End Sub
@@ -93,11 +96,12 @@ Public Class Focuser
                 ' With no port configured the request is ignored and the driver stays
                 ' disconnected without an error.
                 If ComPort = "" Then Exit Property
-                ArduinoConnected = True
                 AscomSerial.PortName = ComPort
                 ' DTR stays disabled when the port opens.
                 AscomSerial.DTREnable = False
                 AscomSerial.Connected = True
+                ' Only a port that opened counts as connected.
+                ArduinoConnected = True
                 ' Drop any bytes that arrived while the port was opening before the first
                 ' command is sent.
                 AscomSerial.ClearBuffers()
@@ -142,6 +146,8 @@ Public Class Focuser
     End Property
 
     Public Sub Dispose() Implements IFocuserV2.Dispose
+        ' A connected driver closes its port, so the port is free again.
+        Connected = False
         AscomUtil.Dispose()
         AscomUtil = Nothing
     End Sub
@@ -203,15 +209,20 @@ Public Class Focuser
         ' The position is sent as decimal text, e.g. Move(1500) transmits "1,1500" and LF.
         AscomSerial.Transmit("1," & Position & vbLf)
         sAns = ""
-        ' Read timeouts are swallowed, so this keeps waiting across many 500 ms reads while
-        ' the focuser travels; Move returns only after the exact line "OK" followed by CR LF.
-        Do
-            Try
-                sAns = AscomSerial.ReceiveTerminated(vbLf)
-            Catch ex As Exception
-            End Try
-        Loop While sAns <> "OK" & vbCrLf
-        AstroFocusIsMoving = False
+        ' Read timeouts are swallowed until MoveTimeoutMs has passed, so this keeps waiting
+        ' across many 500 ms reads while the focuser travels; Move returns after the exact line
+        ' "OK" followed by CR LF, and throws on a later timeout or any other read error.
+        Dim Deadline As Date = Now.AddMilliseconds(MoveTimeoutMs)
+        Try
+            Do
+                Try
+                    sAns = AscomSerial.ReceiveTerminated(vbLf)
+                Catch ex As TimeoutException When Now < Deadline
+                End Try
+            Loop While sAns <> "OK" & vbCrLf
+        Finally
+            AstroFocusIsMoving = False
+        End Try
     End Sub
 
     Public ReadOnly Property Position As Integer Implements IFocuserV2.Position
@@ -285,12 +296,12 @@ Public Class Focuser
         ' the answer to this one.
         AscomSerial.ClearBuffers()
         AscomSerial.Transmit(Command & vbLf)
-        ' Stays as the reply when ReceiveTerminated throws, such as after the 500 ms timeout;
-        ' numeric callers then get 0 from Val.
-        sAns = "TIMEOUT"
+        ' A reply that does not come within the 500 ms timeout, or a failed read, is reported to
+        ' the caller, so no property returns a value the controller did not send.
         Try
             sAns = AscomSerial.ReceiveTerminated(vbLf)
         Catch ex As Exception
+            Throw New ASCOM.DriverException("No reply from the focuser to " & Command & ".", ex)
         End Try
         Return sAns
     End Function

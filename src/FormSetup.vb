@@ -84,14 +84,16 @@ Public Class FormSetup
     Focuser.AscomSerial.Transmit("2," & CStr(Me.NumericMove.Value) & vbLf)
     ' Wait for movement to be terminated
     Dim result0 As String = ""
-    ' Receive errors are ignored so the wait outlasts read timeouts during a long move. The reply
-    ' keeps its CR LF, so the last 4 characters must be "OK" plus CR LF.
+    ' Read timeouts are ignored so the wait outlasts them during a long move, until the move's
+    ' time limit ends it; other receive errors are thrown. The reply keeps its CR LF, so the last
+    ' 4 characters must be "OK" plus CR LF.
+    Dim Deadline As Date = Now.AddMilliseconds(Focuser.MoveTimeoutMs)
     Do
       Try
         result0 = Focuser.AscomSerial.ReceiveTerminated(vbLf)
-      Catch ex As Exception
+      Catch ex As TimeoutException
       End Try
-    Loop Until (Strings.Right(result0, 4) = "OK" & vbCrLf)
+    Loop Until (Strings.Right(result0, 4) = "OK" & vbCrLf) Or (Now > Deadline)
     ' Move ended
     Me.LabelPosition.Text = Val(Arduino("0,0"))
     AllEnabled(True)
@@ -119,12 +121,13 @@ Public Class FormSetup
     Focuser.AscomSerial.Transmit("2," & CStr(-Me.NumericMove.Value) & vbLf)
     ' Wait for movement to be terminated
     Dim result0 As String = ""
+    Dim Deadline As Date = Now.AddMilliseconds(Focuser.MoveTimeoutMs)
     Do
       Try
         result0 = Focuser.AscomSerial.ReceiveTerminated(vbLf)
-      Catch ex As Exception
+      Catch ex As TimeoutException
       End Try
-    Loop Until (Strings.Right(result0, 4) = "OK" & vbCrLf)
+    Loop Until (Strings.Right(result0, 4) = "OK" & vbCrLf) Or (Now > Deadline)
     ' Move ended
     Me.LabelPosition.Text = Val(Arduino("0,0"))
     AllEnabled(True)

@@ -43,10 +43,18 @@ Public Class FocuserTests
     Dim F As Focuser = ConnectedFocuser()
     Assert.True(F.Link)
     FocuserController.Position = 10
+    Dim Second As New Focuser()
     Assert.Equal(10, F.Position)
     F.Link = False
     Assert.False(F.Connected)
     Assert.Throws(Of InvalidOperationException)(Function() F.Position)
+    ' A port that another program holds does not open, and the driver stays disconnected.
+    Dim Other As New Serial With {.PortName = "COM3", .Connected = True}
+    Assert.Throws(Of UnauthorizedAccessException)(Sub() F.Connected = True)
+    Assert.False(F.Connected)
+    Other.Connected = False
+    F.Connected = True
+    Assert.True(F.Connected)
   End Sub
 
   <Fact>
@@ -88,6 +96,18 @@ Public Class FocuserTests
     F.Move(1500)
     Assert.Equal(1500, F.Position)
     Assert.False(F.IsMoving)
+    ' A controller that hangs ends the move with an error once its time is up, and its position
+    ' is not read as 0.
+    Focuser.MoveTimeoutMs = 1000
+    FocuserController.Answering = False
+    Try
+      Assert.Throws(Of TimeoutException)(Sub() F.Move(2000))
+      Assert.False(F.IsMoving)
+      Assert.Throws(Of ASCOM.DriverException)(Function() F.Position)
+    Finally
+      FocuserController.Answering = True
+      Focuser.MoveTimeoutMs = 900000
+    End Try
   End Sub
 
   <Fact>
@@ -131,9 +151,11 @@ Public Class FocuserTests
   End Sub
 
   <Fact>
-  Sub DisposeReleasesTheUtilities()
-    Dim F As New Focuser()
+  Sub DisposeClosesThePort()
+    Dim F As Focuser = ConnectedFocuser()
     F.Dispose()
+    Dim Other As New Serial With {.PortName = "COM3", .Connected = True}
+    Other.Connected = False
   End Sub
 
 End Class

@@ -102,9 +102,17 @@ Public Class FormTests
         Press(box, "<")
         Press(box, "<")
         shown &= " " & Label(box, "LabelPosition")
+        ' A controller that hangs holds the form only until the move's time is up.
+        Focuser.MoveTimeoutMs = 1000
+        FocuserController.Answering = False
+        Press(box, ">")
+        Press(box, "<")
+        shown &= " " & Find(Of Button)(box, "ButtonIn").Enabled
+        FocuserController.Answering = True
         box.Close()
       End Sub)
-    Assert.Equal("1250 750", shown)
+    Focuser.MoveTimeoutMs = 900000
+    Assert.Equal("1250 750 True", shown)
     Assert.Equal(750, FocuserController.Position)
   End Sub
 

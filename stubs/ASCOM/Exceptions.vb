@@ -29,4 +29,11 @@ Namespace ASCOM
     End Sub
   End Class
 
+  Public Class DriverException
+    Inherits Exception
+    Public Sub New(ByVal message As String, ByVal inner As Exception)
+      MyBase.New(message, inner)
+    End Sub
+  End Class
+
 End Namespace

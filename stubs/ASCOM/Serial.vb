@@ -9,7 +9,24 @@ Namespace ASCOM.Utilities
     Public Property PortName As String
     Public Property DTREnable As Boolean
     Public Property ReceiveTimeoutMs As Integer
+    ' The ports that a Serial holds open, so that a second one cannot open them, as on a real
+    ' machine.
+    Private Shared ReadOnly OpenPorts As New HashSet(Of String)
+    Private IsOpen As Boolean
+
     Public Property Connected As Boolean
+      Get
+        Return IsOpen
+      End Get
+      Set(value As Boolean)
+        If value = IsOpen Then Return
+        If value AndAlso Not OpenPorts.Add(PortName) Then
+          Throw New UnauthorizedAccessException("Access to the port '" & PortName & "' is denied.")
+        End If
+        If Not value Then OpenPorts.Remove(PortName)
+        IsOpen = value
+      End Set
+    End Property
 
     Private Sent As String = ""
     Private Received As String = ""
@@ -29,7 +46,8 @@ Namespace ASCOM.Utilities
       Sent &= data
       Dim lineEnd As Integer = Sent.IndexOf(vbLf)
       Do While lineEnd >= 0
-        Received &= FocuserController.Answer(Sent.Substring(0, lineEnd)) & vbCrLf
+        Dim reply As String = FocuserController.Answer(Sent.Substring(0, lineEnd))
+        If reply IsNot Nothing Then Received &= reply & vbCrLf
         Sent = Sent.Substring(lineEnd + 1)
         lineEnd = Sent.IndexOf(vbLf)
       Loop

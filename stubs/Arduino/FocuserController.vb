@@ -12,15 +12,19 @@ Namespace Arduino
     Public Shared HasSensor As Boolean = True
     Public Shared SensorReading As Double = 12.5
     Public Shared Firmware As String = "1.0"
+    ' Tests may make the controller hang: it then neither carries out nor answers a command.
+    Public Shared Answering As Boolean = True
     ' Values that "C,0" reads and "C,N" sets: coefficient (6), step size in hundredths of a
     ' micron (8), power (10), pulse (11), pause (12) and stepper mode (13).
     Public Shared ReadOnly Settings As New Dictionary(Of Integer, Integer) From {
       {6, 0}, {8, 250}, {10, 127}, {11, 10}, {12, 1}, {13, 3}}
 
     ''' <summary>
-    ''' Carries out one command line and returns its answer, without the CR LF.
+    ''' Carries out one command line and returns its answer, without the CR LF; Nothing while it
+    ''' hangs.
     ''' </summary>
     Public Shared Function Answer(ByVal command As String) As String
+      If Not Answering Then Return Nothing
       Dim parts() As String = command.Trim().Split(","c)
       Dim code As Integer = CInt(parts(0))
       Dim value As Integer = CInt(parts(1))
