@@ -98,6 +98,7 @@ Public Class FocuserTests
     Assert.False(F.IsMoving)
     ' A controller that hangs ends the move with an error once its time is up, and its position
     ' is not read as 0.
+    Dim Limit As Integer = Focuser.MoveTimeoutMs
     Focuser.MoveTimeoutMs = 1000
     FocuserController.Answering = False
     Try
@@ -106,7 +107,7 @@ Public Class FocuserTests
       Assert.Throws(Of ASCOM.DriverException)(Function() F.Position)
     Finally
       FocuserController.Answering = True
-      Focuser.MoveTimeoutMs = 900000
+      Focuser.MoveTimeoutMs = Limit
     End Try
   End Sub
 

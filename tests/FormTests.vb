@@ -94,6 +94,7 @@ Public Class FormTests
     FocuserController.Position = 1000
     FocuserController.UpperLimit = 9000
     Dim shown As String = ""
+    Dim Limit As Integer = Focuser.MoveTimeoutMs
     User.Answer(AddressOf F.SetupDialog,
       Sub(box)
         Numeric(box, "NumericMove").Value = 250
@@ -111,7 +112,7 @@ Public Class FormTests
         FocuserController.Answering = True
         box.Close()
       End Sub)
-    Focuser.MoveTimeoutMs = 900000
+    Focuser.MoveTimeoutMs = Limit
     Assert.Equal("1250 750 True", shown)
     Assert.Equal(750, FocuserController.Position)
   End Sub
