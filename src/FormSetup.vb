@@ -19,7 +19,7 @@ Public Class FormSetup
   End Sub
 
   Private Sub FormSetup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-    Dim ArduinoPosition As Integer
+    Dim StepperMode As Integer
     Dim ArduinoBoundary As Integer
 
     UpdatePar = False
@@ -60,14 +60,14 @@ Public Class FormSetup
     Catch ex As Exception
       Me.NumericPause.Value = 1
     End Try
-    ArduinoPosition = Val(Arduino("13,0"))
+    StepperMode = Val(Arduino("13,0"))
     ' Any mode outside 1..3, including 0 from a timeout, is shown as half step.
-    If (ArduinoPosition < 1) Or (ArduinoPosition > 3) Then
-      ArduinoPosition = 3
+    If (StepperMode < 1) Or (StepperMode > 3) Then
+      StepperMode = 3
     End If
-    RadioButtonFullOne.Checked = (ArduinoPosition = 1)
-    RadioButtonFullTwo.Checked = (ArduinoPosition = 2)
-    RadioButtonHalf.Checked = (ArduinoPosition = 3)
+    RadioButtonFullOne.Checked = (StepperMode = 1)
+    RadioButtonFullTwo.Checked = (StepperMode = 2)
+    RadioButtonHalf.Checked = (StepperMode = 3)
 
     UpdatePar = True
   End Sub
@@ -83,17 +83,17 @@ Public Class FormSetup
     ' Transmit command
     Focuser.AscomSerial.Transmit("2," & CStr(Me.NumericMove.Value) & vbLf)
     ' Wait for movement to be terminated
-    Dim result0 As String = ""
+    Dim Ris As String = ""
     ' Read timeouts are ignored so the wait outlasts them during a long move, until the move's
     ' time limit ends it; other receive errors are thrown. The reply keeps its CR LF, so the last
     ' 4 characters must be "OK" plus CR LF.
     Dim Deadline As Date = Now.AddMilliseconds(Focuser.MoveTimeoutMs)
     Do
       Try
-        result0 = Focuser.AscomSerial.ReceiveTerminated(vbLf)
+        Ris = Focuser.AscomSerial.ReceiveTerminated(vbLf)
       Catch ex As TimeoutException
       End Try
-    Loop Until (Strings.Right(result0, 4) = "OK" & vbCrLf) Or (Now > Deadline)
+    Loop Until (Strings.Right(Ris, 4) = "OK" & vbCrLf) Or (Now > Deadline)
     ' Move ended
     Me.LabelPosition.Text = Val(Arduino("0,0"))
     AllEnabled(True)
@@ -120,14 +120,14 @@ Public Class FormSetup
     ' Transmit command
     Focuser.AscomSerial.Transmit("2," & CStr(-Me.NumericMove.Value) & vbLf)
     ' Wait for movement to be terminated
-    Dim result0 As String = ""
+    Dim Ris As String = ""
     Dim Deadline As Date = Now.AddMilliseconds(Focuser.MoveTimeoutMs)
     Do
       Try
-        result0 = Focuser.AscomSerial.ReceiveTerminated(vbLf)
+        Ris = Focuser.AscomSerial.ReceiveTerminated(vbLf)
       Catch ex As TimeoutException
       End Try
-    Loop Until (Strings.Right(result0, 4) = "OK" & vbCrLf) Or (Now > Deadline)
+    Loop Until (Strings.Right(Ris, 4) = "OK" & vbCrLf) Or (Now > Deadline)
     ' Move ended
     Me.LabelPosition.Text = Val(Arduino("0,0"))
     AllEnabled(True)
