@@ -370,8 +370,8 @@ Public Class Focuser
     Friend Sub WriteProfile()
         Using P As New Profile()
             P.DeviceType = "Focuser"
-            P.WriteValue(DriverID, ComPortProfileName, ComPort.ToString())
-            P.WriteValue(DriverID, MoveStepProfileName, MoveStep.ToString())
+            P.WriteValue(DriverID, ComPortProfileName, ComPort)
+            P.WriteValue(DriverID, MoveStepProfileName, MoveStep)
         End Using
     End Sub
 

@@ -165,10 +165,8 @@ Public Class FormSetup
           If ctDialog.ShowDialog() = DialogResult.OK Then
             ' Update the label
             Focuser.AscomUtil.WaitForMilliseconds(250)
-            Dim Ris As String
             ' The dialog set the limit, so it is read back from the controller for the label.
-            Ris = Arduino("4,0")
-            Me.LabelMinMax.Text = "0 - " & Ris.ToString
+            Me.LabelMinMax.Text = "0 - " & Arduino("4,0")
           End If
         End Using
       End If
