@@ -178,7 +178,7 @@ Public Class FormSetup
   End Sub
 
   Private Function Arduino(ByVal Command As String) As String
-    ' Send input command to the project
+    ' Send a command to the controller and return its reply
     Focuser.AscomSerial.ClearBuffers()
     Focuser.AscomSerial.Transmit(Command & vbLf)
     ' This is returned when no LF-terminated reply arrives, and Val turns it into 0.
